@@ -1,0 +1,16 @@
+Public Class MyExpception
+    Inherits Exception
+    Public Sub New(ByVal message As String)
+        MyBase.New(message)
+    End Sub
+End Class
+
+Public Class MessageExpception
+    Inherits Exception
+    ''' <summary>
+    ''' The base Exception stores the text and returns it from Message.
+    ''' </summary>
+    Public Sub New(ByVal message As String)
+        MyBase.New(message)
+    End Sub
+End Class
