@@ -128,8 +128,8 @@ namespace utils
 		public static void ReadRegInfo()
 		{
 			//find the current directory
-			string executingDir = Assembly.GetExecutingAssembly().GetName().CodeBase;
-			// CodeBase is the assembly path, so Registration.db sits beside the executable.
+			string executingDir = Assembly.GetExecutingAssembly().Location;
+			// Location is the assembly path, so Registration.db sits beside the executable.
 			string currentDir = Path.GetDirectoryName(executingDir);
 
 			//create the filepath to the registration db by finding the current dir and adding the name of the file
@@ -151,7 +151,7 @@ namespace utils
 		public static void WriteRegInfo()
 		{
 			//find the current directory
-			string executingDir = Assembly.GetExecutingAssembly().GetName().CodeBase;
+			string executingDir = Assembly.GetExecutingAssembly().Location;
 			string currentDir = Path.GetDirectoryName(executingDir);
 
 			//create the filepath to the registration db by finding the current dir and adding the name of the file

@@ -691,6 +691,7 @@ Partial Class CalcPro
         Me.Controls.Add(Me.Answer)
         Me.Controls.Add(Me.ClrBnt)
         Me.Controls.Add(Me.PictureBox1)
+        Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Menu = Me.MainMenu1
         Me.Text = "TotalCalc"

@@ -16,8 +16,8 @@ Public Class SavingLoading
         Dim Filepath As String
         Dim StoragePath As String
 
-        ' CodeBase gives the assembly's own path, and the state file sits in that directory.
-        AppDir = Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase
+        ' Location gives the assembly's own path, and the state file sits in that directory.
+        AppDir = Reflection.Assembly.GetExecutingAssembly().Location
         Filepath = Path.GetDirectoryName(AppDir)
         StoragePath = Path.Combine(Filepath, "TotalCalc_Saved.txt")
 
@@ -55,7 +55,7 @@ Public Class SavingLoading
         Dim Filepath As String
         Dim StoragePath As String
 
-        AppDir = Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase
+        AppDir = Reflection.Assembly.GetExecutingAssembly().Location
         Filepath = Path.GetDirectoryName(AppDir)
         StoragePath = Path.Combine(Filepath, "TotalCalc_Saved.txt")
 
