@@ -1188,7 +1188,7 @@ Public Class CalcPro
     End Sub
 
 
-    Private Sub Input_Cut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Input_Cut.Click
+    Private Sub Input_Cut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Input_Cut.Click, Cut.Click
         utils.SystemClipboard.SetClipboardText(Input.Text)
         Input.Text = Nothing
     End Sub
