@@ -1092,12 +1092,12 @@ Public Class CalcPro
                 End If
                 A.ShowDialog()
                 If A.hasexpired = True And (A.DialogResult = Windows.Forms.DialogResult.OK Or A.DialogResult = Windows.Forms.DialogResult.Cancel) Then
-                    Application.Exit()
+                    End
                 ElseIf A.hasexpired = False And A.DialogResult = Windows.Forms.DialogResult.Yes Then
 
                 End If
             ElseIf Splash.DialogResult = Windows.Forms.DialogResult.OK And Splash.daysused >= 10 Then
-                Application.Exit()
+                End
             End If
 
         End If

@@ -91,6 +91,7 @@ Partial Class SplashScreen
         Me.Controls.Add(Me.RegisterMe)
         Me.Controls.Add(Me.DaysDisplay)
         Me.Controls.Add(Me.Label1)
+        Me.ControlBox = False
         Me.Text = "TotalCalc"
 
     End Sub
