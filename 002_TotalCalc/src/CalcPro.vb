@@ -409,8 +409,8 @@ Public Class CalcPro
 
     ''' <summary>
     ''' Replaces every case-insensitive occurrence of search with its value, building the result in
-    ''' first_part one character at a time. entrystring must not be empty, or the first Substring
-    ''' throws.
+    ''' first_part one character at a time. The memory M matches only in upper case, so the mod
+    ''' operator is left alone. entrystring must not be empty, or the first Substring throws.
     ''' </summary>
     Public Sub Check_For_String(ByVal search As String, ByRef entrystring As String)
         Dim srch As String = search
@@ -425,7 +425,7 @@ Public Class CalcPro
             letter = entry.Substring(0, 1)
             entry = entry.Substring(1)
 
-            If letter.ToLower = srch(instances_found).ToString.ToLower Then
+            If letter.ToLower = srch(instances_found).ToString.ToLower And (search <> "M" Or letter = "M") Then
                 instances_found += 1
                 string_to_find += letter
                 If instances_found = srch_length Then
