@@ -119,3 +119,20 @@ Friend Module Driver
     End Function
 
 End Module
+
+''' <summary>A CalcPro started in a fresh folder for each test, and disposed after it.</summary>
+Public MustInherit Class Started
+    Implements IDisposable
+
+    Protected ReadOnly calc As CalcPro
+
+    Protected Sub New()
+        FreshFolder()
+        calc = Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        calc.Dispose()
+    End Sub
+
+End Class

@@ -1,29 +1,10 @@
 ''' <summary>Evaluation through the input and = key, and the parser rules it rests on.</summary>
 Public Class EvaluatorTests
-    Implements IDisposable
-
-    Private ReadOnly calc As CalcPro
-
-    Public Sub New()
-        FreshFolder()
-        calc = Start()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        calc.Dispose()
-    End Sub
-
-    Private Sub Check(expected As String, ParamArray inputs As String())
-        For Each text As String In inputs
-            Assert.Equal(expected, Calculate(calc, text) & " for " & text)
-        Next
-    End Sub
+    Inherits Started
 
     <Fact>
     Public Sub EqualsShowsValueWithPrecedenceBracketsAndUnclosedBracketAtEnd()
-        Check("20 for (2+3)*4", "(2+3)*4")
-        Check("3 for 1+2*(3-2", "1+2*(3-2")
-        Check("0.0012 for 1.2E-3", "1.2E-3")
+        Assert.Equal({"20", "3", "0.0012"}, {"(2+3)*4", "1+2*(3-2", "1.2E-3"}.Select(Function(t) Calculate(calc, t)))
     End Sub
 
     <Fact>

@@ -2,18 +2,7 @@ Imports System.Drawing
 
 ''' <summary>The keypad jobs, each through CalcPro's own keys after a real start.</summary>
 Public Class KeypadTests
-    Implements IDisposable
-
-    Private ReadOnly calc As CalcPro
-
-    Public Sub New()
-        FreshFolder()
-        calc = Start()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        calc.Dispose()
-    End Sub
+    Inherits Started
 
     <Fact>
     Public Sub KeysInsertAtCaretContinueFromAnsClearDeleteAndRecall()

@@ -1,17 +1,6 @@
 ''' <summary>The menu jobs and the dialogs they open, after a real start.</summary>
 Public Class MenuTests
-    Implements IDisposable
-
-    Private ReadOnly calc As CalcPro
-
-    Public Sub New()
-        FreshFolder()
-        calc = Start()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        calc.Dispose()
-    End Sub
+    Inherits Started
 
     <Fact>
     Public Sub CopyTakesInputWhenFocusedElseAnswerAndPasteInsertsAtCaret()
