@@ -27,9 +27,9 @@ namespace utils.example
 			TotalCalc.CalcPro calc = new TotalCalc.CalcPro();
 			Tester tester = new Tester(calc.EvaluateTest);
 			tester.test();
-			tester.testBrackets();
-			// Options > Degrees, as testTrigDegrees expects.
+			// Options > Degrees, as testBrackets and testTrigDegrees expect.
 			calc.Menu.MenuItems[1].MenuItems[1].PerformClick();
+			tester.testBrackets();
 			tester.testTrigDegrees();
 			Console.WriteLine(tester.Counter + " checks ran");
 

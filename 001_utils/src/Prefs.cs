@@ -253,9 +253,12 @@ namespace utils
 				
 				// Because the bitmap is shared, only the invalid rectangle is cleared, painted and
 				// copied back. Pixels left by other controls outside it are never shown.
-				g.Clip = new Region(pe.ClipRectangle);
+				Region clip = new Region(pe.ClipRectangle);
+				g.Clip = clip;
 				g.Clear(BackColor);
 				OnPaintDoubleBuffer(g, pe.ClipRectangle);
+				g.Dispose();
+				clip.Dispose();
 
 				// Source and destination are the same rectangle, because the bitmap is drawn in
 				// this control's client coordinates.
@@ -310,11 +313,15 @@ namespace utils
 			}  
  
 			/// <summary>
-			/// Euclid's algorithm for a &gt;= b &gt; 0, stopping at a remainder of 1 (coprime) or
-			/// 0. For GcdPrim(12, 8), r is 4, then 0, and the result is 4.
+			/// Euclid's algorithm for a &gt;= b &gt;= 0, stopping at a remainder of 1 (coprime) or
+			/// 0. For GcdPrim(12, 8), r is 4, then 0, and the result is 4. A zero b gives a, so 0/d
+			/// reduces to 0/1.
 			/// </summary>
 			private static int GcdPrim(int a, int b)
 			{
+				if (b == 0)
+					return a;
+
 				int r = a % b;
  
 				while (r > 1) 

@@ -92,7 +92,6 @@ namespace utils
 	
 			// open clipboard
 			OpenClipboard(IntPtr.Zero);
-			hText = AllocHLocal(( text.Length + 1) * Marshal.SystemDefaultCharSize);
 			hText = StringToHGlobalUni(text);
 
 			// EmptyClipboard and SetClipboardData only work between OpenClipboard and
@@ -123,7 +122,10 @@ namespace utils
 			IntPtr ptr = GetClipboardData(ClipboardFormats.UnicodeText);
 
 			if(ptr == IntPtr.Zero)
+			{
+				CloseClipboard();
 				return null;
+			}
 
 			// The string is copied out before CloseClipboard, because the returned handle belongs
 			// to the clipboard and may change after it is closed.

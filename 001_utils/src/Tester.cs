@@ -155,7 +155,7 @@ namespace utils
 			checkApprox("asinh(sinh(.23))", 0.23 ); 
 			checkApprox("sinh(asinh(.23))", 0.23 ); 
 			checkApprox("acosh(cosh(.23))", 0.23 ); 
-			checkApprox("cosh(acosh(.23))", 0.23 ); 
+			checkApprox("cosh(acosh(1.23))", 1.23 ); 
 			checkApprox("atanh(tanh(.23))", 0.23 ); 
 			checkApprox("tanh(atanh(.23))", 0.23 ); 
 
@@ -259,11 +259,12 @@ namespace utils
 				if(testResult == -1)
 				{
 					// The tolerance scales with magnitude: it is 10 to the power of (rounded log10
-					// of result minus 6). A result of 28875.6 gives p = 4 and a tolerance of 0.01.
-					// A result of 0 gives a tolerance of 0, so only an exact match passes.
-					double p = Math.Round(Math.Log10(result));
+					// of the result's size minus 6). A result of 28875.6 or -28875.6 gives p = 4 and
+					// a tolerance of 0.01. A result of 0 gives a tolerance of 0, so only an exact
+					// match passes, and a NaN result never passes.
+					double p = Math.Round(Math.Log10(Math.Abs(result)));
 
-					if(Math.Abs(result - d) > Math.Pow(10, p - 6) )
+					if(!(Math.Abs(result - d) <= Math.Pow(10, p - 6)))
 					{
 						error("checkApprox (" + s + ") " + result + " != " + d);
 					}

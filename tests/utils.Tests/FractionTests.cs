@@ -15,6 +15,7 @@ namespace utils.Tests
 			Assert.Equal("1/6", (half * third).ToString());
 			Assert.Equal("3/2", (half / third).ToString());
 			Assert.Equal("-1/2", (-half).ToString());
+			Assert.Equal("0/1", (half - half).ToString());
 		}
 
 		[Fact]

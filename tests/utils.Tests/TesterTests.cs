@@ -12,7 +12,7 @@ namespace utils.Tests
 		{
 			if (expression == "2+5")
 				throw new InvalidOperationException("no");
-			value = 0;
+			value = expression.StartsWith("-") ? -1 : 0;
 			return expression == "2*5" ? 0 : -1;
 		}
 
@@ -38,10 +38,11 @@ namespace utils.Tests
 			tester.checkExact("2/5", 0.4);
 			tester.checkExact("0", 0);
 			tester.checkApprox("1.2E3", 1.2E3);
+			tester.checkApprox("-2", -2);
 			tester.checkStringExact("cos(90)", 0);
 			timer.Dispose();
-			Assert.Equal(new[] { "checkExact 2+5 threw an exception no", "checkExact 2*5 gives a syntax error", "checkExact (2/5) 0 != 0.4", "checkApprox (1.2E3) 0 != 1200" }, boxes);
-			Assert.Equal(6, tester.Counter);
+			Assert.Equal(new[] { "checkExact 2+5 threw an exception no", "checkExact 2*5 gives a syntax error", "checkExact (2/5) 0 != 0.4", "checkApprox (1.2E3) 0 != 1200", "checkApprox (-2) -1 != -2" }, boxes);
+			Assert.Equal(7, tester.Counter);
 		}
 	}
 }
