@@ -47,15 +47,15 @@ Public Class AccuracySettings
 
     ''' <summary>
     ''' If parsing fails, the message shows, NoDecimalPlaces keeps its earlier value and the dialog
-    ''' still returns OK.
+    ''' stays open for the number to be corrected.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             NoDecimalPlaces = Integer.Parse(DecimalPlaces.Text)
+            DialogResult = DialogResult.OK
         Catch ex As System.Exception
             MsgBox("Invalid number")
         End Try
-        DialogResult = DialogResult.OK
     End Sub
 
     Private Sub DecimalPlaces_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecimalPlaces.TextChanged

@@ -102,6 +102,8 @@ Public Class CalcPro
     ''' <summary>
     ''' Returns -1 when parsing ends without the error flag and 0 otherwise, because Not False
     ''' converts to -1. Callers test for a nonzero result, and value is written in both cases.
+    ''' Input left over after the expression throws, except spaces and one closing bracket: a
+    ''' stray one, or the one MatchToken1 appends for an unclosed bracket.
     ''' </summary>
     Public Function Evaluate(ByVal s As String, ByRef value As Double) As Integer
         ErrorFlag = False
@@ -111,7 +113,7 @@ Public Class CalcPro
         e_input = s
         NextToken1()
         value = Parse(1)
-        If Token1 <> "" And ErrorFlag Then Throw New Exception()
+        If Trim(Token1 & e_input) <> "" And Trim(Token1 & e_input) <> ")" Then Throw New Exception()
         Return CInt(Not ErrorFlag)
     End Function
 
@@ -119,7 +121,7 @@ Public Class CalcPro
     ''' Precedence climbing: p is the lowest binding level an operator may have and still be taken
     ''' here, and higher numbers bind tighter. The levels are and 5, comparisons 6, + and - 7, mod
     ''' 8, \ 9, * and / 10, ^ 11 and postfix ! 12. Each right operand is parsed one level higher, so
-    ''' 2+3*4 gives 14.
+    ''' 2+3*4 gives 14, except that of ^, which is parsed at 11 so 2^3^2 gives 2^9.
     ''' </summary>
     Public Function Parse(ByVal p As Integer) As Double
         Dim T As Double
@@ -157,7 +159,7 @@ Public Class CalcPro
         While Not ErrorFlag
             If p <= 11 And Token1 = "^" Then
                 NextToken1()  'exponentiate is right associative
-                T = T ^ Parse(12)
+                T = T ^ Parse(11)
             ElseIf p <= 10 And Token1 = "*" Then
                 NextToken1()
                 T = T * Parse(11)
@@ -262,8 +264,8 @@ Public Class CalcPro
         End Select
 
         ' Inverse circular results come back in radians and are turned into degrees here, so
-        ' asin(1) in degree mode gives 90. Inverse hyperbolics, which end in H, are skipped.
-        If Not radians And (fun.Substring(0, 1).ToUpper = "A") And (fun.Substring(fun.Length - 1, 1).ToUpper <> "H") Then
+        ' asin(1) in degree mode gives 90. Inverse hyperbolics, which end in H, and abs are skipped.
+        If Not radians And (fun.Substring(0, 1).ToUpper = "A") And (fun.Substring(fun.Length - 1, 1).ToUpper <> "H") And LCase(fun) <> "abs" Then
             T = T * 180 / Math.PI
         End If
         Dim e As Double
@@ -328,7 +330,8 @@ Public Class CalcPro
                         e_input = Mid$(e_input, 2)
                     End If
                     e_spelling += c
-                    If (e_input = "") Then Exit Do
+                    ' At the end of the input nothing is left to put back after the loop.
+                    If (e_input = "") Then c = "" : Exit Do
                     c = e_input.Substring(0, 1)
                     e_input = Mid$(e_input, 2)
 
@@ -409,8 +412,9 @@ Public Class CalcPro
 
     ''' <summary>
     ''' Replaces every case-insensitive occurrence of search with its value, building the result in
-    ''' first_part one character at a time. The memory M matches only in upper case, so the mod
-    ''' operator is left alone. entrystring must not be empty, or the first Substring throws.
+    ''' first_part one character at a time. The memory M is not matched where it begins mod, so the
+    ''' mod operator is left alone. A partial match at the end is kept as typed. entrystring must
+    ''' not be empty, or the first Substring throws.
     ''' </summary>
     Public Sub Check_For_String(ByVal search As String, ByRef entrystring As String)
         Dim srch As String = search
@@ -425,7 +429,7 @@ Public Class CalcPro
             letter = entry.Substring(0, 1)
             entry = entry.Substring(1)
 
-            If letter.ToLower = srch(instances_found).ToString.ToLower And (search <> "M" Or letter = "M") Then
+            If letter.ToLower = srch(instances_found).ToString.ToLower And (search <> "M" Or Not (letter & entry).ToLower.StartsWith("mod")) Then
                 instances_found += 1
                 string_to_find += letter
                 If instances_found = srch_length Then
@@ -442,7 +446,7 @@ Public Class CalcPro
             End If
         Loop Until entry = ""
 
-        entrystring = first_part
+        entrystring = first_part & string_to_find
     End Sub
 
     ''' <summary>
@@ -467,9 +471,9 @@ Public Class CalcPro
         End Select
 
         If first_part <> "" Then
-            If first_part.Substring(first_part.Length - 1, 1) <> "(" And Not first_part.EndsWith("+") And Not first_part.EndsWith("-") And Not first_part.EndsWith("*") And Not first_part.EndsWith("/") Then
+            If first_part.Substring(first_part.Length - 1, 1) <> "(" And Not first_part.EndsWith("+") And Not first_part.EndsWith("-") And Not first_part.EndsWith("*") And Not first_part.EndsWith("/") And Not first_part.EndsWith("^") Then
                 first_part = first_part & "*" & inserter
-            ElseIf first_part.Substring(first_part.Length - 1, 1) = "(" Or first_part.EndsWith("+") Or first_part.EndsWith("-") Or first_part.EndsWith("*") Or first_part.EndsWith("/") Then
+            ElseIf first_part.Substring(first_part.Length - 1, 1) = "(" Or first_part.EndsWith("+") Or first_part.EndsWith("-") Or first_part.EndsWith("*") Or first_part.EndsWith("/") Or first_part.EndsWith("^") Then
                 first_part = first_part & inserter
             End If
         Else
@@ -497,7 +501,8 @@ Public Class CalcPro
     End Sub
 
     ''' <summary>
-    ''' Works for whole numbers from 0 to 170, since 170! is the largest that fits in a Double.
+    ''' Works for whole numbers from 0 to 170, since 170! is the largest that fits in a Double, and
+    ''' refuses negative ones.
     ''' Answer starts at n and is multiplied by 2 up to n-1, so for 5 that is 5*2*3*4 = 120. Both 0
     ''' and 1 give 1.
     ''' </summary>
@@ -511,6 +516,8 @@ Public Class CalcPro
             Answer = 1
         ElseIf n <> CDbl(t(0)) Then
             Throw New MessageExpception("The number you would like to work out the factorial of must be a whole number")
+        ElseIf n < 0 Then
+            Throw New MessageExpception("The number you would like to work out the factorial of must not be negative")
         ElseIf n > 170 Then
             Throw New MessageExpception("The number you would like to work out the factorial of must be less than 170")
         Else
@@ -729,7 +736,8 @@ Public Class CalcPro
 
         ElseIf EvaluateButton.BntFunction = "Rad" Or EvaluateButton.BntFunction = "Deg" Then
 
-            If radians Then
+            ' The key pressed sets the mode, and both keys are set to match it.
+            If EvaluateButton.BntFunction = "Deg" Then
                 radians = False
                 RadiansSelect.Checked = False
                 DegreesSelect.Checked = True
@@ -738,6 +746,10 @@ Public Class CalcPro
                 RadiansSelect.Checked = True
                 DegreesSelect.Checked = False
             End If
+            DegreesButton.selected = Not radians
+            RadiansButton.selected = radians
+            DegreesButton.Invalidate()
+            RadiansButton.Invalidate()
 
         ElseIf EvaluateButton.BntFunction = "right" Then
 
@@ -814,6 +826,20 @@ Public Class CalcPro
                 MemPlusButton.Text = "M-"
                 MemPlusButton.Invalidate()
 
+            ElseIf EvaluateButton.selected = False And HyperbolicButton.selected Then
+                SineButton.BntFunction = "sinh("
+                SineButton.Text = "sinh"
+                SineButton.Invalidate()
+                CosButton.BntFunction = "cosh("
+                CosButton.Text = "cosh"
+                CosButton.Invalidate()
+                TanButton.BntFunction = "tanh("
+                TanButton.Text = "tanh"
+                TanButton.Invalidate()
+                MemPlusButton.BntFunction = "M+"
+                MemPlusButton.Text = "M+"
+                MemPlusButton.Invalidate()
+
             End If
 
         ElseIf EvaluateButton.BntFunction = "Hyp" Then
@@ -850,6 +876,17 @@ Public Class CalcPro
                 CosButton.Invalidate()
                 TanButton.BntFunction = "atanh("
                 TanButton.Text = "tanH"
+                TanButton.Invalidate()
+
+            ElseIf EvaluateButton.selected = False And InverseButton.selected Then
+                SineButton.BntFunction = "Asin("
+                SineButton.Text = "Asin"
+                SineButton.Invalidate()
+                CosButton.BntFunction = "Acos("
+                CosButton.Text = "Acos"
+                CosButton.Invalidate()
+                TanButton.BntFunction = "Atan("
+                TanButton.Text = "Atan"
                 TanButton.Invalidate()
 
             End If
@@ -1125,7 +1162,7 @@ Public Class CalcPro
     End Sub
 
     Private Sub Paste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Paste.Click
-        Input.Text = Input.Text.Insert(Input.SelectionStart, utils.SystemClipboard.GetClipboardText)
+        If utils.SystemClipboard.IsClipboardTextAvailable Then Input.Text = Input.Text.Insert(Input.SelectionStart, utils.SystemClipboard.GetClipboardText)
     End Sub
 
     Private Sub CalcPro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Click
@@ -1199,7 +1236,7 @@ Public Class CalcPro
     End Sub
 
     Private Sub Input_Paste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Input_Paste.Click
-        Input.Text = Input.Text.Insert(Input.SelectionStart, utils.SystemClipboard.GetClipboardText)
+        If utils.SystemClipboard.IsClipboardTextAvailable Then Input.Text = Input.Text.Insert(Input.SelectionStart, utils.SystemClipboard.GetClipboardText)
     End Sub
 
     Private Sub Input_Clear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Input_Clear.Click
@@ -1217,21 +1254,21 @@ Public Class CalcPro
     End Sub
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
-
+        Dim overlayFont As New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Regular)
 
         If accuracySettings.AccuracyOn Then
-            e.Graphics.DrawString(CStr(accuracySettings.NoDecimalPlaces) & ".d.p", New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Regular), New System.Drawing.SolidBrush(System.Drawing.Color.PaleTurquoise), 193, 49)
+            e.Graphics.DrawString(CStr(accuracySettings.NoDecimalPlaces) & ".d.p", overlayFont, System.Drawing.Brushes.PaleTurquoise, 193, 49)
         End If
         ' Comparing a Double with Nothing compares it with 0, so the memory indicator is hidden
         ' whenever memory is zero.
         If Memory <> Nothing Then
             If MemoryDisplayed.Checked = True Then
-                e.Graphics.DrawString("M = " & CStr(Memory), New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Regular), New System.Drawing.SolidBrush(System.Drawing.Color.DarkRed), 10, 49)
+                e.Graphics.DrawString("M = " & CStr(Memory), overlayFont, System.Drawing.Brushes.DarkRed, 10, 49)
             Else
-                e.Graphics.DrawString("M", New System.Drawing.Font("Microsoft Sans Serif", 9, System.Drawing.FontStyle.Regular), New System.Drawing.SolidBrush(System.Drawing.Color.DarkRed), 10, 49)
+                e.Graphics.DrawString("M", overlayFont, System.Drawing.Brushes.DarkRed, 10, 49)
             End If
         End If
-
+        overlayFont.Dispose()
     End Sub
 
 

@@ -145,17 +145,19 @@ Public Class MyButton
         End If
         ' This is a string comparison: "1" to "9" qualify, "0" does not, and "10" would.
         If (BntFunction >= "1") And (BntFunction <= "9") Then
-            txtsize = e.Graphics.MeasureString(Text, New Font("Arial", 12, FontStyle.Bold))
+            ' The number font is made once per button and kept in Font_.
+            If Font_ Is Nothing Then Font_ = New Font("Arial", 12, FontStyle.Bold)
+            txtsize = e.Graphics.MeasureString(Text, Font_)
             ' Assigning to Integer rounds half to even: width 40 and text 15 wide give 12.5,
             ' stored as 12.
             CurX = (Width - txtsize.Width) / 2
             CurY = (Height - txtsize.Height) / 2
-            e.Graphics.DrawString(Text, New Font("Arial", 12, FontStyle.Bold), New SolidBrush(Color.Red), CurX, CurY)
+            e.Graphics.DrawString(Text, Font_, Brushes.Red, CurX, CurY)
         Else
             txtsize = e.Graphics.MeasureString(Text, Font)
             CurX = (Width - txtsize.Width) / 2
             CurY = (Height - txtsize.Height) / 2
-            e.Graphics.DrawString(Text, Font, New SolidBrush(Color.Black), CurX, CurY)
+            e.Graphics.DrawString(Text, Font, Brushes.Black, CurX, CurY)
         End If
     End Sub
 

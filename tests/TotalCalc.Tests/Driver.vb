@@ -89,7 +89,7 @@ Friend Module Driver
         Return calc.Answer.Text
     End Function
 
-    ''' <summary>Options > Accuracy Level: ticks Round Value to, enters places and presses OK.</summary>
+    ''' <summary>Options > Accuracy Level: ticks Round Value to, enters places and presses OK, then Cancel if a message box refused the places.</summary>
     Public Sub SetAccuracy(calc As CalcPro, places As String)
         Modal(Sub() calc.Accuracy.PerformClick(),
               Sub(f)
@@ -97,7 +97,9 @@ Friend Module Driver
                       Dim a As AccuracySettings = DirectCast(f, AccuracySettings)
                       a.RoundTo_Tick.CheckState = CheckState.Checked
                       a.DecimalPlaces.Text = places
+                      Dim boxes As Integer = Said.Count
                       a.Button1.PerformClick()
+                      If Said.Count > boxes Then a.Button2.PerformClick()
                   Else
                       Answer(f)
                   End If

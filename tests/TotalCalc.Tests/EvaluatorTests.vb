@@ -9,10 +9,10 @@ Public Class EvaluatorTests
 
     <Fact>
     Public Sub BadInputShowsSyntaxError()
-        For Each text As String In {"*2", "foo(2)", "(2 3)+1"}
+        For Each text As String In {"*2", "foo(2)", "(2 3)+1", "2 3"}
             Calculate(calc, text)
         Next
-        Assert.Equal({"Syntax Error", "Syntax Error", "Syntax Error; Expected ), got '3'"}, Said.Skip(1))
+        Assert.Equal({"Syntax Error", "Syntax Error", "Syntax Error; Expected ), got '3'", "Syntax Error"}, Said.Skip(1))
     End Sub
 
     <Fact>
@@ -30,6 +30,7 @@ Public Class EvaluatorTests
     Public Sub IntegerDivisionRoundsOperandsAndModKeepsFraction()
         Assert.Equal("4", Calculate(calc, "7.5\2"))
         Assert.Equal("1.5", Calculate(calc, "7.5 mod 2"))
+        Assert.Equal("1", Calculate(calc, "7 MOD 2"))
     End Sub
 
     <Fact>
@@ -49,6 +50,8 @@ Public Class EvaluatorTests
         Dim r As Double = CDbl(Calculate(calc, "rnd(10)"))
         Assert.InRange(r, 0, 10)
         Assert.NotEqual("Rnd", Calculate(calc, "Rnd"))
+        Calculate(calc, "pi/4")
+        Assert.Equal("1", Calculate(calc, "tan"))
     End Sub
 
     <Fact>
@@ -61,6 +64,9 @@ Public Class EvaluatorTests
         Dim text As String = "2pi(1)"
         calc.ConstantCheck(text)
         Assert.Equal("2*" & Math.PI & "*(1)", text)
+        text = "2^pi"
+        calc.ConstantCheck(text)
+        Assert.Equal("2^" & Math.PI, text)
     End Sub
 
     <Fact>

@@ -33,7 +33,9 @@ Public Class KeypadTests
         Assert.True(calc.DegreesSelect.Checked)
         Assert.False(calc.RadiansButton.selected)
         Assert.Equal("0.5", Calculate(calc, "sin(30)"))
+        Assert.Equal("1", Calculate(calc, "abs(-1)"))
         calc.RadiansSelect.PerformClick()
+        Press(calc.RadiansButton)
         Assert.True(calc.RadiansButton.selected)
         Assert.False(calc.DegreesButton.selected)
         Assert.Equal("1", Calculate(calc, "sin(pi/2)"))
@@ -51,6 +53,10 @@ Public Class KeypadTests
         Assert.False(calc.InverseButton.selected Or calc.HyperbolicButton.selected)
         Press(calc.HyperbolicButton)
         Assert.Equal("tanh", calc.TanButton.Text)
+        Press(calc.InverseButton, calc.InverseButton)
+        Assert.Equal({"sinh", "M+"}, {calc.SineButton.Text, calc.MemPlusButton.Text})
+        Press(calc.InverseButton, calc.HyperbolicButton)
+        Assert.Equal("Asin", calc.SineButton.Text)
     End Sub
 
     <Fact>

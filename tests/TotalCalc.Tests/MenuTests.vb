@@ -4,6 +4,10 @@ Public Class MenuTests
 
     <Fact>
     Public Sub CopyTakesInputWhenFocusedElseAnswerAndPasteInsertsAtCaret()
+        GetType(utils.SystemClipboard).GetMethod("EmptyClipboard", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+        calc.Input.Text = "1"
+        calc.Paste.PerformClick()
+        Assert.Equal("1", calc.Input.Text)
         Calculate(calc, "7*6")
         calc.Input.Focus()
         Assert.True(calc.Cut.Enabled)
