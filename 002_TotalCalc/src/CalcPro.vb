@@ -1156,8 +1156,8 @@ Public Class CalcPro
             RadiansSelect.Checked = True
             DegreesSelect.Checked = False
         End If
-        ' ANS follows the restored answer text.
-        ANS = Answer.Text
+        ' ANS follows the restored answer text; with none restored it keeps its 0.
+        If Answer.Text <> Nothing Then ANS = Answer.Text
         RandomSeed = Now.Millisecond
     End Sub
 

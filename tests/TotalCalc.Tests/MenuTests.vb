@@ -41,12 +41,13 @@ Public Class MenuTests
 
     <Fact>
     Public Sub ExportAppendsInputAnswerAndDate()
+        Modal(Sub() calc.Export.PerformClick())
         calc.Input.Text = "2+6"
         Modal(Sub() calc.Export.PerformClick())
         calc.Input.Text = "3*3"
         Modal(Sub() calc.Export.PerformClick())
         Dim day As String = "[" & CStr(Today) & "]"
-        Assert.Equal({"> 2+6", "= 8", day, "> 3*3", "= 9", day}, File.ReadAllLines("My Documents/TotalCalc_Calculation.txt"))
+        Assert.Equal({"> ", "= 0", day, "> 2+6", "= 8", day, "> 3*3", "= 9", day}, File.ReadAllLines("My Documents/TotalCalc_Calculation.txt"))
         Assert.StartsWith("The current calculation and answer have been exported", Said.Last())
     End Sub
 
