@@ -404,7 +404,7 @@ Public Class CalcPro
             If e_input.Length <= 1 And Token2 = ")" Then
                 e_input += ")"
             Else
-                Throw New MyExpception("; Expected " & Token2 & ", got '" & e_spelling & "'")
+                Throw New MyException("; Expected " & Token2 & ", got '" & e_spelling & "'")
             End If
         End If
         NextToken1()
@@ -515,11 +515,11 @@ Public Class CalcPro
             Answer = 1
             Answer = 1
         ElseIf n <> CDbl(t(0)) Then
-            Throw New MessageExpception("The number you would like to work out the factorial of must be a whole number")
+            Throw New MessageException("The number you would like to work out the factorial of must be a whole number")
         ElseIf n < 0 Then
-            Throw New MessageExpception("The number you would like to work out the factorial of must not be negative")
+            Throw New MessageException("The number you would like to work out the factorial of must not be negative")
         ElseIf n > 170 Then
-            Throw New MessageExpception("The number you would like to work out the factorial of must be less than 170")
+            Throw New MessageException("The number you would like to work out the factorial of must be less than 170")
         Else
             Answer = n
             For i = 2 To n - 1
@@ -1039,10 +1039,10 @@ Public Class CalcPro
                     saveload.SavingCalculations(CDbl(ANS), Input.Text, accuracySettings.AccuracyOn, accuracySettings.NoDecimalPlaces, radians)
                 End If
                 matherror = False
-            Catch ex As MyExpception
+            Catch ex As MyException
                 MsgBox("Syntax Error" & ex.Message)
                 Input.Focus()
-            Catch ex As MessageExpception
+            Catch ex As MessageException
                 MsgBox(ex.Message)
                 Input.Focus()
             Catch ex As Exception
