@@ -60,7 +60,7 @@ Public Class CalcPro
     'Variables for function EVALUATION
     Private ClickedOn As PictureBox
     Private e_input As String
-    Private Token1 As String
+    Private Token As String
     Private e_spelling As String
     Private ErrorFlag As Boolean
     ''' <summary>
@@ -103,17 +103,17 @@ Public Class CalcPro
     ''' Returns -1 when parsing ends without the error flag and 0 otherwise, because Not False
     ''' converts to -1. Callers test for a nonzero result, and value is written in both cases.
     ''' Input left over after the expression throws, except spaces and one closing bracket: a
-    ''' stray one, or the one MatchToken1 appends for an unclosed bracket.
+    ''' stray one, or the one MatchToken appends for an unclosed bracket.
     ''' </summary>
     Public Function Evaluate(ByVal s As String, ByRef value As Double) As Integer
         ErrorFlag = False
 
-        ' NextToken1 consumes e_input from the front, and the first token is read before Parse
+        ' NextToken consumes e_input from the front, and the first token is read before Parse
         ' starts.
         e_input = s
-        NextToken1()
+        NextToken()
         value = Parse(1)
-        If Trim(Token1 & e_input) <> "" And Trim(Token1 & e_input) <> ")" Then Throw New Exception()
+        If Trim(Token & e_input) <> "" And Trim(Token & e_input) <> ")" Then Throw New Exception()
         Return CInt(Not ErrorFlag)
     End Function
 
@@ -127,28 +127,28 @@ Public Class CalcPro
         Dim T As Double
         Dim f As String
 
-        If Token1 = "num" Then
+        If Token = "num" Then
             T = Val(e_spelling)
-            NextToken1()
-        ElseIf Token1 = "-" Then
-            NextToken1()
+            NextToken()
+        ElseIf Token = "-" Then
+            NextToken()
             ' Unary minus parses its operand at level 11, which still takes ^, so -2^2 gives -4,
             ' not 4.
             T = -Parse(11)
-        ElseIf Token1 = "not" Then
-            NextToken1()
+        ElseIf Token = "not" Then
+            NextToken()
             ' not converts its operand to Long and flips every bit, so not 0 gives -1.
             T = Not CLng(Parse(6))
-        ElseIf Token1 = "(" Then
-            NextToken1()
+        ElseIf Token = "(" Then
+            NextToken()
             T = Parse(1)
-            MatchToken1(")")
-        ElseIf Token1 = "id" Then
+            MatchToken(")")
+        ElseIf Token = "id" Then
             f = e_spelling
-            NextToken1()
-            MatchToken1("(")
+            NextToken()
+            MatchToken("(")
             T = Parse(1)
-            MatchToken1(")")
+            MatchToken(")")
             T = EvaluateFunction(f, T)
         Else
             ' A token that cannot begin an operand throws, and the caller shows it as a syntax
@@ -157,59 +157,59 @@ Public Class CalcPro
         End If
 
         While Not ErrorFlag
-            If p <= 11 And Token1 = "^" Then
-                NextToken1()  'exponentiate is right associative
+            If p <= 11 And Token = "^" Then
+                NextToken()  'exponentiate is right associative
                 T = T ^ Parse(11)
-            ElseIf p <= 10 And Token1 = "*" Then
-                NextToken1()
+            ElseIf p <= 10 And Token = "*" Then
+                NextToken()
                 T = T * Parse(11)
-            ElseIf p <= 10 And Token1 = "/" Then
+            ElseIf p <= 10 And Token = "/" Then
 
-                NextToken1()
+                NextToken()
                 T = T / Parse(11)
                 UsedDivide = True
-            ElseIf p <= 9 And Token1 = "\" Then
-                NextToken1()
+            ElseIf p <= 9 And Token = "\" Then
+                NextToken()
                 ' CLng rounds both sides to the nearest whole number, with halves going to even,
                 ' before dividing. So 7.5\2 becomes 8\2, giving 4.
                 T = CLng(T) \ CLng(Parse(10))
-            ElseIf p <= 8 And Token1 = "mod" Then
-                NextToken1()
+            ElseIf p <= 8 And Token = "mod" Then
+                NextToken()
                 ' Mod works on the Double values, so 7.5 mod 2 gives 1.5.
                 T = T Mod Parse(9)
-            ElseIf p <= 7 And Token1 = "+" Then
-                NextToken1()
+            ElseIf p <= 7 And Token = "+" Then
+                NextToken()
                 T = T + Parse(8)
-            ElseIf p <= 7 And Token1 = "-" Then
-                NextToken1()
+            ElseIf p <= 7 And Token = "-" Then
+                NextToken()
                 T = T - Parse(8)
-            ElseIf p <= 6 And Token1 = "=" Then
-                NextToken1()
+            ElseIf p <= 6 And Token = "=" Then
+                NextToken()
                 ' Comparisons turn a VB Boolean into a number, so a true test gives -1 and a false
                 ' one 0. For example, 2<3 evaluates to -1.
                 T = CInt(T = Parse(7))
-            ElseIf p <= 6 And Token1 = "<" Then
-                NextToken1()
+            ElseIf p <= 6 And Token = "<" Then
+                NextToken()
                 T = CInt(T < Parse(7))
-            ElseIf p <= 6 And Token1 = ">" Then
-                NextToken1()
+            ElseIf p <= 6 And Token = ">" Then
+                NextToken()
                 T = CInt(T > Parse(7))
-            ElseIf p <= 6 And Token1 = "<>" Then
-                NextToken1()
+            ElseIf p <= 6 And Token = "<>" Then
+                NextToken()
                 T = CInt(T <> Parse(7))
-            ElseIf p <= 6 And Token1 = "<=" Then
-                NextToken1()
+            ElseIf p <= 6 And Token = "<=" Then
+                NextToken()
                 T = CInt(T <= Parse(7))
-            ElseIf p <= 6 And Token1 = ">=" Then
-                NextToken1()
+            ElseIf p <= 6 And Token = ">=" Then
+                NextToken()
                 T = CInt(T >= Parse(7))
-            ElseIf p <= 5 And Token1 = "and" Then
-                NextToken1()
+            ElseIf p <= 5 And Token = "and" Then
+                NextToken()
                 ' With Option Strict Off, And on Doubles converts both sides to Long and works
                 ' bitwise, so 6 and 3 gives 2.
                 T = T And Parse(6)
-            ElseIf p <= 12 And Token1 = "!" Then
-                NextToken1()
+            ElseIf p <= 12 And Token = "!" Then
+                NextToken()
                 T = Factorial(T)
             Else
                 Exit While
@@ -294,20 +294,20 @@ Public Class CalcPro
         EvaluateFunction = T
     End Function
 
-    Public Sub NextToken1()
+    Public Sub NextToken()
         'Purpose:  Get next token, ignoring whitespace
-        'Ensures:  prior to call, Token1 member contains first character of e_input
+        'Ensures:  prior to call, Token member contains first character of e_input
         '             "num" if e_input begins with integer or floating point number,
         '           in which case e_spelling contains largest such number.
         '           "id" if e_input begins with an identifier,
         '             in which case e_spelling contains longest possible identifier
-        '             that's not a keyword, and the Token1 is lowercase of e_spelling
+        '             that's not a keyword, and the Token is lowercase of e_spelling
         '           otherwise first character of e_input.
         'Requires: All white space must be space or tab or CR or LF
 
         Dim c As String
 
-        Token1 = ""
+        Token = ""
         e_spelling = ""
 
         Do
@@ -318,7 +318,7 @@ Public Class CalcPro
 
         Select Case LCase(c)           'LCase to remove any ambiguity with "E"
             Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "."
-                Token1 = "num"
+                Token = "num"
                 Do
 
                     ' After an e inside a number, the next character is taken unconditionally so
@@ -339,7 +339,7 @@ Public Class CalcPro
                 Loop While (c >= "0" And c <= "9") Or (c = ".") Or (c.ToLower = "e")
                 e_input = c + e_input
             Case "a" To "z", "_", "√"
-                Token1 = "id"
+                Token = "id"
                 Do
                     e_spelling += c
                     If (e_input = "") Then
@@ -357,7 +357,7 @@ Public Class CalcPro
                     e_input = Mid$(e_input, 2)
                 Loop While (c >= "a" And c <= "z") Or (c = "_") Or (c >= "0" And c <= "9")
                 e_input = c + e_input
-                Dim Token2 As Integer = -1
+                Dim isKeyword As Integer = -1
                 Select Case LCase(e_spelling)
                     Case "and"
                     Case "eqv"
@@ -367,47 +367,47 @@ Public Class CalcPro
                     Case "or"
                     Case "xor"
                     Case Else
-                        Token2 = 0
+                        isKeyword = 0
                 End Select
 
                 ' Keywords become their own token. Any other name stays "id" and must be followed
                 ' by a bracketed argument.
-                If Token2 <> 0 Then Token1 = LCase(e_spelling)
+                If isKeyword <> 0 Then Token = LCase(e_spelling)
 
             ' < or > followed by = or > forms one two-character operator such as <= or <>. A < or
             ' > at the very end of the input makes Substring throw, which is reported as a syntax
             ' error.
             Case "<", ">"
-                Token1 = c
+                Token = c
                 c = e_input.Substring(0, 1)
                 If c = "=" Or c = ">" Then
-                    Token1 += c
+                    Token += c
                     e_input = Mid$(e_input, 2)
                 End If
             Case Else
-                Token1 = c
+                Token = c
         End Select
 
-        ' For operators and other single characters, e_spelling mirrors Token1 so error messages
+        ' For operators and other single characters, e_spelling mirrors Token so error messages
         ' can quote the text.
-        If e_spelling = "" Then e_spelling = Token1
+        If e_spelling = "" Then e_spelling = Token
     End Sub
 
-    Public Sub MatchToken1(ByVal Token2 As String)
-        'Check == Token1.
-        'If yes, then NextToken1().
+    Public Sub MatchToken(ByVal expected As String)
+        'Check expected == Token.
+        'If yes, then NextToken().
         'If no, then print error message.
 
-        If Not ErrorFlag And Token1 <> Token2 Then
+        If Not ErrorFlag And Token <> expected Then
             ' A missing closing bracket is allowed only at the very end of the input. A ')' is
             ' appended and read as the next token, so sin(30 evaluates like sin(30).
-            If e_input.Length <= 1 And Token2 = ")" Then
+            If e_input.Length <= 1 And expected = ")" Then
                 e_input += ")"
             Else
-                Throw New MyException("; Expected " & Token2 & ", got '" & e_spelling & "'")
+                Throw New MyException("; Expected " & expected & ", got '" & e_spelling & "'")
             End If
         End If
-        NextToken1()
+        NextToken()
     End Sub
 
     ''' <summary>
