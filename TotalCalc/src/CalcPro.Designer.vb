@@ -37,7 +37,7 @@ Partial Class CalcPro
     Friend WithEvents Bnt9 As System.Windows.Forms.Panel
     Friend WithEvents OpenBracketBnt As System.Windows.Forms.Panel
     Friend WithEvents CloseBracketBnt As System.Windows.Forms.Panel
-    Friend WithEvents ExpedientialBnt As System.Windows.Forms.Panel
+    Friend WithEvents ExponentBnt As System.Windows.Forms.Panel
     Friend WithEvents AnsBnt As System.Windows.Forms.Panel
     Friend WithEvents TanBtn As System.Windows.Forms.Panel
     Friend WithEvents InvBtn As System.Windows.Forms.Panel
@@ -143,7 +143,7 @@ Partial Class CalcPro
         Me.BntDoubleNaught = New System.Windows.Forms.Panel()
         Me.OpenBracketBnt = New System.Windows.Forms.Panel()
         Me.CloseBracketBnt = New System.Windows.Forms.Panel()
-        Me.ExpedientialBnt = New System.Windows.Forms.Panel()
+        Me.ExponentBnt = New System.Windows.Forms.Panel()
         Me.AnsBnt = New System.Windows.Forms.Panel()
         Me.SquareRoot = New System.Windows.Forms.Panel()
         Me.TanBtn = New System.Windows.Forms.Panel()
@@ -464,11 +464,11 @@ Partial Class CalcPro
         Me.CloseBracketBnt.Location = New System.Drawing.Point(122, 138)
         Me.CloseBracketBnt.Size = New System.Drawing.Size(32, 16)
         '
-        'ExpedientialBnt
+        'ExponentBnt
         '
-        Me.ExpedientialBnt.BackColor = System.Drawing.Color.PapayaWhip
-        Me.ExpedientialBnt.Location = New System.Drawing.Point(158, 214)
-        Me.ExpedientialBnt.Size = New System.Drawing.Size(32, 22)
+        Me.ExponentBnt.BackColor = System.Drawing.Color.PapayaWhip
+        Me.ExponentBnt.Location = New System.Drawing.Point(158, 214)
+        Me.ExponentBnt.Size = New System.Drawing.Size(32, 22)
         '
         'AnsBnt
         '
@@ -669,7 +669,7 @@ Partial Class CalcPro
         Me.Controls.Add(Me.AnsBnt)
         Me.Controls.Add(Me.OpenBracketBnt)
         Me.Controls.Add(Me.CloseBracketBnt)
-        Me.Controls.Add(Me.ExpedientialBnt)
+        Me.Controls.Add(Me.ExponentBnt)
         Me.Controls.Add(Me.BntNaught)
         Me.Controls.Add(Me.BntDoubleNaught)
         Me.Controls.Add(Me.BntDot)

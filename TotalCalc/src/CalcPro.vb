@@ -54,7 +54,7 @@ Public Class CalcPro
     Friend WithEvents NaughtButton As New MyButton
     Friend WithEvents OpenBracketButton As New MyButton
     Friend WithEvents CloseBracketButton As New MyButton
-    Friend WithEvents ExpedientialButton As New MyButton
+    Friend WithEvents ExponentButton As New MyButton
     Friend WithEvents AnsButton As New MyButton
 
     'Variables for function EVALUATION
@@ -601,9 +601,9 @@ Public Class CalcPro
         CloseBracketButton.Text = ")"
         CloseBracketButton.attach(CloseBracketBnt)
 
-        ExpedientialButton.Text = "Exp"
-        ExpedientialButton.BntFunction = "E"
-        ExpedientialButton.attach(ExpedientialBnt)
+        ExponentButton.Text = "Exp"
+        ExponentButton.BntFunction = "E"
+        ExponentButton.attach(ExponentBnt)
 
         AnsButton.Text = "Ans"
         AnsButton.BntFunction = "Ans"
@@ -723,7 +723,7 @@ Public Class CalcPro
     ''' All keypad buttons share this handler and are told apart by BntFunction. Anything not
     ''' matched below is inserted as text at the caret.
     ''' </summary>
-    Private Sub Button_Pressed(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddButton.pressed, BackSpaceButton.pressed, ClrButton.pressed, CosButton.pressed, DegreesButton.pressed, DivideButton.pressed, DoubleNaughtButton.pressed, DotButton.pressed, eButton.pressed, EqualsButton.pressed, ExpedientialButton.pressed, FactorialButton.pressed, FractionButton.pressed, HalfFractionButton.pressed, HyperbolicButton.pressed, InverseButton.pressed, LnButton.pressed, LogButton.pressed, MemButton.pressed, MemClrButton.pressed, MemPlusButton.pressed, MinusButton.pressed, NaughtButton.pressed, NO1.pressed, NO2.pressed, NO3.pressed, NO4.pressed, NO5.pressed, NO6.pressed, NO7.pressed, NO8.pressed, NO9.pressed, OpenBracketButton.pressed, CloseBracketButton.pressed, PercentButton.pressed, PiButton.pressed, PowerButton.pressed, RadiansButton.pressed, RndButton.pressed, ReplayLeftButton.pressed, ReplayRightButton.pressed, SineButton.pressed, SquareButton.pressed, SquareRootButton.pressed, TanButton.pressed, TimesButton.pressed, AnsButton.pressed
+    Private Sub Button_Pressed(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddButton.pressed, BackSpaceButton.pressed, ClrButton.pressed, CosButton.pressed, DegreesButton.pressed, DivideButton.pressed, DoubleNaughtButton.pressed, DotButton.pressed, eButton.pressed, EqualsButton.pressed, ExponentButton.pressed, FactorialButton.pressed, FractionButton.pressed, HalfFractionButton.pressed, HyperbolicButton.pressed, InverseButton.pressed, LnButton.pressed, LogButton.pressed, MemButton.pressed, MemClrButton.pressed, MemPlusButton.pressed, MinusButton.pressed, NaughtButton.pressed, NO1.pressed, NO2.pressed, NO3.pressed, NO4.pressed, NO5.pressed, NO6.pressed, NO7.pressed, NO8.pressed, NO9.pressed, OpenBracketButton.pressed, CloseBracketButton.pressed, PercentButton.pressed, PiButton.pressed, PowerButton.pressed, RadiansButton.pressed, RndButton.pressed, ReplayLeftButton.pressed, ReplayRightButton.pressed, SineButton.pressed, SquareButton.pressed, SquareRootButton.pressed, TanButton.pressed, TimesButton.pressed, AnsButton.pressed
         Dim EvaluateButton As MyButton = DirectCast(sender, MyButton)
         If EvaluateButton.BntFunction = "Clr" Then
             ' The first Clr empties the input. A second Clr on an already empty input clears the
