@@ -163,10 +163,10 @@ Partial Class CalcPro
         Me.SineBtn = New System.Windows.Forms.Panel()
         Me.FactorialBtn = New System.Windows.Forms.Panel()
         Me.Mem = New System.Windows.Forms.Panel()
-        Me.HalfFractionBtn = New System.Windows.Forms.Panel()
+        Me.FractionBtn = New System.Windows.Forms.Panel()
         Me.LnBtn = New System.Windows.Forms.Panel()
         Me.MemClr = New System.Windows.Forms.Panel()
-        Me.FractionBtn = New System.Windows.Forms.Panel()
+        Me.HalfFractionBtn = New System.Windows.Forms.Panel()
         Me.LogBtn = New System.Windows.Forms.Panel()
         Me.MemPlus = New System.Windows.Forms.Panel()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -584,11 +584,11 @@ Partial Class CalcPro
         Me.Mem.Location = New System.Drawing.Point(86, 118)
         Me.Mem.Size = New System.Drawing.Size(32, 16)
         '
-        'HalfFractionBtn
+        'FractionBtn
         '
-        Me.HalfFractionBtn.BackColor = System.Drawing.Color.FromArgb(CType(192, Byte), CType(255, Byte), CType(192, Byte))
-        Me.HalfFractionBtn.Location = New System.Drawing.Point(50, 98)
-        Me.HalfFractionBtn.Size = New System.Drawing.Size(32, 16)
+        Me.FractionBtn.BackColor = System.Drawing.Color.FromArgb(CType(192, Byte), CType(255, Byte), CType(192, Byte))
+        Me.FractionBtn.Location = New System.Drawing.Point(50, 98)
+        Me.FractionBtn.Size = New System.Drawing.Size(32, 16)
         '
         'LnBtn
         '
@@ -602,11 +602,11 @@ Partial Class CalcPro
         Me.MemClr.Location = New System.Drawing.Point(50, 118)
         Me.MemClr.Size = New System.Drawing.Size(32, 16)
         '
-        'FractionBtn
+        'HalfFractionBtn
         '
-        Me.FractionBtn.BackColor = System.Drawing.Color.FromArgb(CType(192, Byte), CType(255, Byte), CType(192, Byte))
-        Me.FractionBtn.Location = New System.Drawing.Point(14, 98)
-        Me.FractionBtn.Size = New System.Drawing.Size(32, 16)
+        Me.HalfFractionBtn.BackColor = System.Drawing.Color.FromArgb(CType(192, Byte), CType(255, Byte), CType(192, Byte))
+        Me.HalfFractionBtn.Location = New System.Drawing.Point(14, 98)
+        Me.HalfFractionBtn.Size = New System.Drawing.Size(32, 16)
         '
         'LogBtn
         '
@@ -642,10 +642,10 @@ Partial Class CalcPro
         Me.Controls.Add(Me.Input)
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.FractionBtn)
+        Me.Controls.Add(Me.HalfFractionBtn)
         Me.Controls.Add(Me.LogBtn)
         Me.Controls.Add(Me.MemPlus)
-        Me.Controls.Add(Me.HalfFractionBtn)
+        Me.Controls.Add(Me.FractionBtn)
         Me.Controls.Add(Me.LnBtn)
         Me.Controls.Add(Me.MemClr)
         Me.Controls.Add(Me.FactorialBtn)

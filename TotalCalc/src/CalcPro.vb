@@ -701,11 +701,11 @@ Public Class CalcPro
 
         HalfFractionButton.Text = "Xa/b"
         HalfFractionButton.BntFunction = "HalfFraction"
-        HalfFractionButton.attach(FractionBtn)
+        HalfFractionButton.attach(HalfFractionBtn)
 
         FractionButton.Text = "c/b"
         FractionButton.BntFunction = "Fraction"
-        FractionButton.attach(HalfFractionBtn)
+        FractionButton.attach(FractionBtn)
 
         RndButton.Text = "Rnd"
         RndButton.BntFunction = "Rnd"
