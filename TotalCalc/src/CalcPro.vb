@@ -724,20 +724,20 @@ Public Class CalcPro
     ''' matched below is inserted as text at the caret.
     ''' </summary>
     Private Sub Button_Pressed(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddButton.pressed, BackSpaceButton.pressed, ClrButton.pressed, CosButton.pressed, DegreesButton.pressed, DivideButton.pressed, DoubleNaughtButton.pressed, DotButton.pressed, eButton.pressed, EqualsButton.pressed, ExponentButton.pressed, FactorialButton.pressed, FractionButton.pressed, HalfFractionButton.pressed, HyperbolicButton.pressed, InverseButton.pressed, LnButton.pressed, LogButton.pressed, MemButton.pressed, MemClrButton.pressed, MemPlusButton.pressed, MinusButton.pressed, NaughtButton.pressed, NO1.pressed, NO2.pressed, NO3.pressed, NO4.pressed, NO5.pressed, NO6.pressed, NO7.pressed, NO8.pressed, NO9.pressed, OpenBracketButton.pressed, CloseBracketButton.pressed, PercentButton.pressed, PiButton.pressed, PowerButton.pressed, RadiansButton.pressed, RndButton.pressed, ReplayLeftButton.pressed, ReplayRightButton.pressed, SineButton.pressed, SquareButton.pressed, SquareRootButton.pressed, TanButton.pressed, TimesButton.pressed, AnsButton.pressed
-        Dim EvaluateButton As MyButton = DirectCast(sender, MyButton)
-        If EvaluateButton.BntFunction = "Clr" Then
+        Dim pressedButton As MyButton = DirectCast(sender, MyButton)
+        If pressedButton.BntFunction = "Clr" Then
             ' The first Clr empties the input. A second Clr on an already empty input clears the
             ' answer as well.
             If Input.Text = Nothing Then Answer.Text = Nothing
             Input.Text = Nothing
 
-        ElseIf EvaluateButton.BntFunction = "=" Then
+        ElseIf pressedButton.BntFunction = "=" Then
             Evaluate()
 
-        ElseIf EvaluateButton.BntFunction = "Rad" Or EvaluateButton.BntFunction = "Deg" Then
+        ElseIf pressedButton.BntFunction = "Rad" Or pressedButton.BntFunction = "Deg" Then
 
             ' The key pressed sets the mode, and both keys are set to match it.
-            If EvaluateButton.BntFunction = "Deg" Then
+            If pressedButton.BntFunction = "Deg" Then
                 radians = False
                 RadiansSelect.Checked = False
                 DegreesSelect.Checked = True
@@ -751,12 +751,12 @@ Public Class CalcPro
             DegreesButton.Invalidate()
             RadiansButton.Invalidate()
 
-        ElseIf EvaluateButton.BntFunction = "right" Then
+        ElseIf pressedButton.BntFunction = "right" Then
 
             Input.SelectionStart += 1
             JustEXE = False
 
-        ElseIf EvaluateButton.BntFunction = "left" Then
+        ElseIf pressedButton.BntFunction = "left" Then
             ' At the start of the line, < brings back the last evaluated input instead of moving
             ' the caret.
             If Input.SelectionStart <> 0 Then
@@ -766,7 +766,7 @@ Public Class CalcPro
             End If
             JustEXE = False
 
-        ElseIf EvaluateButton.BntFunction = "BS" Then
+        ElseIf pressedButton.BntFunction = "BS" Then
             ' Assigning Text resets the caret, so its old position is kept here and restored one
             ' place to the left.
             Dim selectpos As Integer = Input.SelectionStart
@@ -779,10 +779,10 @@ Public Class CalcPro
                 JustEXE = False
             End If
 
-        ElseIf EvaluateButton.BntFunction = "Inv" Then
+        ElseIf pressedButton.BntFunction = "Inv" Then
             ' Inv and Hyp together give the inverse hyperbolic functions. Inv also turns M+ into
             ' M-.
-            If EvaluateButton.selected And Not HyperbolicButton.selected Then
+            If pressedButton.selected And Not HyperbolicButton.selected Then
 
                 SineButton.BntFunction = "Asin("
                 SineButton.Text = "Asin"
@@ -797,7 +797,7 @@ Public Class CalcPro
                 MemPlusButton.Text = "M-"
                 MemPlusButton.Invalidate()
 
-            ElseIf EvaluateButton.selected = False And Not HyperbolicButton.selected Then
+            ElseIf pressedButton.selected = False And Not HyperbolicButton.selected Then
                 SineButton.BntFunction = "sin("
                 SineButton.Text = "sin"
                 SineButton.Invalidate()
@@ -811,7 +811,7 @@ Public Class CalcPro
                 MemPlusButton.Text = "M+"
                 MemPlusButton.Invalidate()
 
-            ElseIf EvaluateButton.selected And HyperbolicButton.selected Then
+            ElseIf pressedButton.selected And HyperbolicButton.selected Then
 
                 SineButton.BntFunction = "asinh("
                 SineButton.Text = "sinH"
@@ -826,7 +826,7 @@ Public Class CalcPro
                 MemPlusButton.Text = "M-"
                 MemPlusButton.Invalidate()
 
-            ElseIf EvaluateButton.selected = False And HyperbolicButton.selected Then
+            ElseIf pressedButton.selected = False And HyperbolicButton.selected Then
                 SineButton.BntFunction = "sinh("
                 SineButton.Text = "sinh"
                 SineButton.Invalidate()
@@ -842,9 +842,9 @@ Public Class CalcPro
 
             End If
 
-        ElseIf EvaluateButton.BntFunction = "Hyp" Then
+        ElseIf pressedButton.BntFunction = "Hyp" Then
 
-            If EvaluateButton.selected And Not InverseButton.selected Then
+            If pressedButton.selected And Not InverseButton.selected Then
                 SineButton.BntFunction = "sinh("
                 SineButton.Text = "sinh"
                 SineButton.Invalidate()
@@ -855,7 +855,7 @@ Public Class CalcPro
                 TanButton.Text = "tanh"
                 TanButton.Invalidate()
 
-            ElseIf EvaluateButton.selected = False And Not InverseButton.selected Then
+            ElseIf pressedButton.selected = False And Not InverseButton.selected Then
                 SineButton.BntFunction = "sin("
                 SineButton.Text = "sin"
                 SineButton.Invalidate()
@@ -866,7 +866,7 @@ Public Class CalcPro
                 TanButton.Text = "tan"
                 TanButton.Invalidate()
 
-            ElseIf EvaluateButton.selected And InverseButton.selected Then
+            ElseIf pressedButton.selected And InverseButton.selected Then
 
                 SineButton.BntFunction = "asinh("
                 SineButton.Text = "sinH"
@@ -878,7 +878,7 @@ Public Class CalcPro
                 TanButton.Text = "tanH"
                 TanButton.Invalidate()
 
-            ElseIf EvaluateButton.selected = False And InverseButton.selected Then
+            ElseIf pressedButton.selected = False And InverseButton.selected Then
                 SineButton.BntFunction = "Asin("
                 SineButton.Text = "Asin"
                 SineButton.Invalidate()
@@ -892,7 +892,7 @@ Public Class CalcPro
             End If
 
 
-        ElseIf EvaluateButton.BntFunction = "M+" Then
+        ElseIf pressedButton.BntFunction = "M+" Then
             ' M+ and M- evaluate first and then add or subtract ANS. This is skipped when ANS is
             ' empty or the text Infinity.
             Call Evaluate()
@@ -900,23 +900,23 @@ Public Class CalcPro
 
             PictureBox1.Invalidate()
 
-        ElseIf EvaluateButton.BntFunction = "M-" Then
+        ElseIf pressedButton.BntFunction = "M-" Then
             Call Evaluate()
             If ANS <> Nothing And ANS <> "Infinity" Then Memory -= CDbl(ANS)
 
             PictureBox1.Invalidate()
 
-        ElseIf EvaluateButton.BntFunction = "%" Then
+        ElseIf pressedButton.BntFunction = "%" Then
             Call Evaluate()
             Percentage()
 
-        ElseIf EvaluateButton.BntFunction = "MClr" Then
+        ElseIf pressedButton.BntFunction = "MClr" Then
             Memory = 0
             PictureBox1.Invalidate()
 
-        ElseIf EvaluateButton.BntFunction = "Fraction" And JustEXE = True Or EvaluateButton.BntFunction = "HalfFraction" And JustEXE = True Then
-            utils.Prefs.fractionthing(CDbl(ANS), Answer.Text, EvaluateButton.BntFunction)
-        ElseIf EvaluateButton.BntFunction = "Fraction" And JustEXE = False Or EvaluateButton.BntFunction = "HalfFraction" And JustEXE = False Then
+        ElseIf pressedButton.BntFunction = "Fraction" And JustEXE = True Or pressedButton.BntFunction = "HalfFraction" And JustEXE = True Then
+            utils.Prefs.fractionthing(CDbl(ANS), Answer.Text, pressedButton.BntFunction)
+        ElseIf pressedButton.BntFunction = "Fraction" And JustEXE = False Or pressedButton.BntFunction = "HalfFraction" And JustEXE = False Then
             Exit Sub
         Else
 
@@ -927,7 +927,7 @@ Public Class CalcPro
             If JustEXE = True Then
                 Input.Text = Nothing
                 JustEXE = False
-                Select Case EvaluateButton.BntFunction
+                Select Case pressedButton.BntFunction
                     Case "+", "-", "*", "/", "^2", "^"
                         Input.Text = "Ans"
                         Input.SelectionStart = Input.TextLength
@@ -936,17 +936,17 @@ Public Class CalcPro
 
             pos = Input.SelectionStart
 
-            Input.Text = Input.Text.Insert(Input.SelectionStart, EvaluateButton.BntFunction)
+            Input.Text = Input.Text.Insert(Input.SelectionStart, pressedButton.BntFunction)
 
             ' Keeps the caret after the inserted text, whether it went in at the end or in the
             ' middle.
             If ((pos = Input.TextLength - 1) Or ((pos = 0) And Input.Text = Nothing)) Then
                 Input.SelectionStart = Input.TextLength
             Else
-                Input.SelectionStart = pos + EvaluateButton.BntFunction.Length
+                Input.SelectionStart = pos + pressedButton.BntFunction.Length
             End If
 
-            Select Case EvaluateButton.BntFunction
+            Select Case pressedButton.BntFunction
                 ' Inserting any trig function clears Inv and Hyp and puts the labels and M+ back
                 ' to their plain forms.
                 Case "sin(", "Asin(", "sinh(", "asinh(", "cos(", "Acos(", "cosh(", "acosh(", "tan(", "Atan(", "tanh(", "atanh("
@@ -1055,11 +1055,11 @@ Public Class CalcPro
 
 #Region "Menu Strip"
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
+    Private Sub ExitButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
         Application.Exit()
     End Sub
 
-    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MemoryClr.Click
+    Private Sub MemoryClr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MemoryClr.Click
         Memory = 0
         PictureBox1.Invalidate()
     End Sub
