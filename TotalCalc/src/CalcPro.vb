@@ -285,7 +285,7 @@ Public Class CalcPro
         ' leading one. For example, 1234.5678901234567 is scaled by 10^-3 to 1.2345678901234567,
         ' rounded to 1.2345678901235, then scaled back.
         If T.ToString.Length > 16 And T <> 0 Then
-            e = Log10(CDbl(Math.Abs(T)))
+            e = Log10(Math.Abs(T))
             e = Math.Round(e)
             T = T * Math.Pow(10, -e)
             T = Math.Round(T, 13)
@@ -417,22 +417,19 @@ Public Class CalcPro
     ''' not be empty, or the first Substring throws.
     ''' </summary>
     Public Sub Check_For_String(ByVal search As String, ByRef entrystring As String)
-        Dim srch As String = search
-        Dim srch_length As Integer = srch.Length
         Dim instances_found As Integer = 0
         Dim string_to_find As String = Nothing
         Dim letter As String
         Dim first_part As String
-        Dim checking As Boolean = False
         Dim entry As String = entrystring
         Do
             letter = entry.Substring(0, 1)
             entry = entry.Substring(1)
 
-            If letter.ToLower = srch(instances_found).ToString.ToLower And (search <> "M" Or Not (letter & entry).ToLower.StartsWith("mod")) Then
+            If letter.ToLower = search(instances_found).ToString.ToLower And (search <> "M" Or Not (letter & entry).ToLower.StartsWith("mod")) Then
                 instances_found += 1
                 string_to_find += letter
-                If instances_found = srch_length Then
+                If instances_found = search.Length Then
                     Call Insert_Value(first_part, search, entry)
                     instances_found = 0
                     string_to_find = Nothing
@@ -457,8 +454,7 @@ Public Class CalcPro
     Public Sub Insert_Value(ByRef first_part As String, ByVal search As String, ByRef last_part As String)
         Dim letter As String
         Dim inserter As Double
-        Dim CONSTANTS As String = search
-        Select Case CONSTANTS
+        Select Case search
             Case "pi"
                 inserter = PI
             Case "ans"
@@ -512,7 +508,6 @@ Public Class CalcPro
         Dim Answer As Double
 
         If n = 0 Then
-            Answer = 1
             Answer = 1
         ElseIf n <> CDbl(t(0)) Then
             Throw New MessageException("The number you would like to work out the factorial of must be a whole number")
@@ -984,7 +979,6 @@ Public Class CalcPro
         Dim position As Integer
         Dim calculation As String
         Dim lastNumber As String
-        Dim answerValue As Double = CDbl(ANS)
         calculation = Input.Text
         position = calculation.Length
         If Not (ANS = Input.Text Or Input.Text = Nothing Or CDbl(ANS) = 0) Then
@@ -1000,7 +994,7 @@ Public Class CalcPro
                 calculation = calculation.Substring(0, calculation.Length - 1)
                 position -= 1
             Loop While ((letter >= "0" And letter <= "9") Or letter = ".") And position > 1
-            Answer.Text = CStr(answerValue / CDbl(lastNumber) * 100)
+            Answer.Text = CStr(CDbl(ANS) / CDbl(lastNumber) * 100)
             If UsedDivide Then
                 Answer.Text = CStr(CDbl(ANS) * 100)
             End If
@@ -1144,7 +1138,6 @@ Public Class CalcPro
         saveload.OpeningCalculations(Answer.Text, Input.Text, accuracySettings.AccuracyOn, accuracySettings.NoDecimalPlaces, radians)
 
         If radians = False Then
-            radians = False
             DegreesButton.selected = True
             DegreesButton.Invalidate()
             RadiansButton.selected = False
@@ -1152,7 +1145,6 @@ Public Class CalcPro
             RadiansSelect.Checked = False
             DegreesSelect.Checked = True
         Else
-            radians = True
             RadiansSelect.Checked = True
             DegreesSelect.Checked = False
         End If
