@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On 
 Imports System.Math
 Imports System.Drawing.Color
-Imports System.Clipboard
+Imports System.Windows.Forms.Clipboard
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.IO
