@@ -13,7 +13,7 @@ Partial Class AccuracySettings
     Friend WithEvents DecimalPlaces As System.Windows.Forms.TextBox
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents RoundTo_Tick As System.Windows.Forms.CheckBox
-    Friend WithEvents um As Microsoft.WindowsCE.Forms.InputPanel
+    Friend WithEvents InputPanel1 As Microsoft.WindowsCE.Forms.InputPanel
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
 
     'NOTE: The following procedure is required by the Windows Form Designer

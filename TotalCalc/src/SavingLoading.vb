@@ -12,14 +12,14 @@ Public Class SavingLoading
                  ByVal Radians As Boolean)
 
         Dim fs As FileStream
+        Dim AssemblyPath As String
         Dim AppDir As String
-        Dim Filepath As String
         Dim StoragePath As String
 
         ' Location gives the assembly's own path, and the state file sits in that directory.
-        AppDir = Reflection.Assembly.GetExecutingAssembly().Location
-        Filepath = Path.GetDirectoryName(AppDir)
-        StoragePath = Path.Combine(Filepath, "TotalCalc_Saved.txt")
+        AssemblyPath = Reflection.Assembly.GetExecutingAssembly().Location
+        AppDir = Path.GetDirectoryName(AssemblyPath)
+        StoragePath = Path.Combine(AppDir, "TotalCalc_Saved.txt")
 
         ' Truncate throws if the file does not exist. The file must already be there, for example
         ' created by OpeningCalculations with OpenOrCreate.
@@ -51,13 +51,13 @@ Public Class SavingLoading
                 ByRef Radians As Boolean)
 
         Dim fs As FileStream
+        Dim AssemblyPath As String
         Dim AppDir As String
-        Dim Filepath As String
         Dim StoragePath As String
 
-        AppDir = Reflection.Assembly.GetExecutingAssembly().Location
-        Filepath = Path.GetDirectoryName(AppDir)
-        StoragePath = Path.Combine(Filepath, "TotalCalc_Saved.txt")
+        AssemblyPath = Reflection.Assembly.GetExecutingAssembly().Location
+        AppDir = Path.GetDirectoryName(AssemblyPath)
+        StoragePath = Path.Combine(AppDir, "TotalCalc_Saved.txt")
 
         fs = New FileStream(StoragePath, FileMode.OpenOrCreate, FileAccess.Read)
 
