@@ -26,17 +26,16 @@ namespace utils
 			{
 				if(d<100)
 				{
-					Fraction f = (Fraction)(double)d;
+					Fraction f = (Fraction)d;
 			
 					if(fractiontype=="Fraction")
 						a = f.Numerator.ToString() + "/" + f.Denominator.ToString();
 					else if(fractiontype=="HalfFraction")
 					{
-						double testiness = (double) f.Numerator / f.Denominator;
-						int whole = (int)testiness;
+						int whole = (int)((double) f.Numerator / f.Denominator);
 						// Splits off the whole part. For 7/2, whole is 3 and numernew is 7 - 3*2 =
 						// 1, giving "3+1/2". For -7/2 the same steps give "-3+-1/2".
-						int numernew = (int)f.Numerator - whole * f.Denominator;
+						int numernew = f.Numerator - whole * f.Denominator;
 						a = whole + "+" + numernew + "/" + f.Denominator;
 					}
 				}
@@ -244,10 +243,10 @@ namespace utils
 
 			protected override void OnPaint(PaintEventArgs pe)
 			{
-				Prefs.DoubleBuffer buffer_ = utils.Prefs.DoubleBuffer.GetInstance();
-				Bitmap bmp = buffer_.GetBuffer();
+				Prefs.DoubleBuffer buffer = utils.Prefs.DoubleBuffer.GetInstance();
+				Bitmap bmp = buffer.GetBuffer();
 				
-				buffer_.Owner = this;
+				buffer.Owner = this;
 
 				Graphics g = Graphics.FromImage(bmp);
 				
@@ -476,7 +475,7 @@ namespace utils
 					tn = ((quot * d_2) + f_2);
 					td = ((quot * d_1) + f_1);
 
-					diff = Math.Abs(value - (double)tn / (double)td);
+					diff = Math.Abs(value - (double)tn / td);
 				}
 
 				// The sign is restored after the expansion has worked on the absolute value.
