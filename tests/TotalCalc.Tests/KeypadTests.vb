@@ -1,6 +1,6 @@
 Imports System.Drawing
 
-''' <summary>The keypad jobs, each through CalcPro's own keys after a real start.</summary>
+''' <summary>The keys of the keypad and the answers they give, after a real start.</summary>
 Public Class KeypadTests
     Inherits Started
 

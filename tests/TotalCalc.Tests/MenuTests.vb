@@ -1,4 +1,4 @@
-''' <summary>The menu jobs and the dialogs they open, after a real start.</summary>
+''' <summary>The menu items and the dialogs they open, after a real start.</summary>
 Public Class MenuTests
     Inherits Started
 
